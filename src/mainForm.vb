@@ -11,12 +11,13 @@ Public Class mainForm
         fileFirmware = srcFirwareText.Text
         ' The .jpg and .txt outputs sit beside the firmware, so "fw.bin" gives "fw.jpg" and
         ' "fw.txt".
-        Dim file_name = fileFirmware.Replace(".bin", "").Replace(".BIN", "")
+        Dim file_name = fileFirmware
+        If file_name.EndsWith(".bin", StringComparison.OrdinalIgnoreCase) Then file_name = file_name.Substring(0, file_name.Length - 4)
         logoFirmware = file_name + ".jpg"
         hashFirmware = file_name + ".txt"
         If fileFirmware <> "" Then
             'reset preview img
-            imgPreview.InitialImage.Dispose()
+            If imgPreview.Image IsNot Nothing Then imgPreview.Image.Dispose()
             imgPreview.Image = Nothing
             'checksum
             Try
@@ -199,13 +200,14 @@ Public Class mainForm
                 Return "Error"
             End If
 
-            Dim hash_file_stream As FileStream = File.OpenRead(file_name)
-            hash_file_stream.Position = 0
-            ' hash_algorithm is an Object, so ComputeHash is bound at run time.
-            Dim hash_file_hash As Byte() = hash_algorithm.ComputeHash(hash_file_stream)
-            Dim value = PrintByteArray(hash_file_hash)
-            hash_file_stream.Close()
-            Return value
+            Using hash_owner As IDisposable = hash_algorithm, hash_file_stream As FileStream = File.OpenRead(file_name)
+                hash_file_stream.Position = 0
+                ' hash_algorithm is an Object, so ComputeHash is bound at run time.
+                Dim hash_file_hash As Byte() = hash_algorithm.ComputeHash(hash_file_stream)
+                Dim value = PrintByteArray(hash_file_hash)
+                hash_file_stream.Close()
+                Return value
+            End Using
         Catch eh As Exception
             Return "Error"
         End Try
@@ -318,7 +320,7 @@ Public Class mainForm
                 'Create RAW 01 + part1
                 Dim tmpByteArray() As Byte
                 tmpByteArray = HexStringToByteArray(data01a)
-                My.Computer.FileSystem.WriteAllBytes("D:\RX\ujicoba\raw.part1", tmpByteArray, False)
+                My.Computer.FileSystem.WriteAllBytes(Path.Combine(Path.GetTempPath(), "raw.part1"), tmpByteArray, False)
 
                 ' GO to Logo Replacement 
                 logTxt.Text += "Mempersiapkan gambar pengganti" & vbCrLf
@@ -339,7 +341,8 @@ Public Class mainForm
                     getFirm = FWhex.Split(sep, StringSplitOptions.None)
                     Dim jpgFirm = getFirm(0)
 
-                    getImg = FWhex.Split(sep2, StringSplitOptions.None)
+                    ' Only the first footer after the header ends the logo; the rest is kept whole.
+                    getImg = FWhex.Substring(jpgFirm.Length).Split(sep2, 2, StringSplitOptions.None)
 
                     imgPass = getImg(1)
                     SaveFileFirmwareDialog.InitialDirectory = "D:\"

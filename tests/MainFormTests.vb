@@ -23,8 +23,6 @@ Public Class MainFormTests
         Directory.CreateDirectory(dir)
         ' Mono's file dialogs fall back to the Desktop folder and stop when it is missing.
         Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Desktop))
-        ' Ganti Logo writes a scratch file under a fixed relative name.
-        Environment.CurrentDirectory = dir
         AddHandler answerer.Tick, AddressOf Answer
         answerer.Start()
         form.Show()
@@ -121,6 +119,11 @@ Public Class MainFormTests
     <Fact>
     Public Sub GantiLogoSplicesThePaddedLogoIntoASavedCopy()
         Dim firmware = WriteFirmware("fw.bin", 262144, True)
+        ' Footer signatures before and after the logo belong to the rest of the firmware.
+        Dim original = System.IO.File.ReadAllBytes(firmware)
+        FromHex("000001B3").CopyTo(original, 100)
+        FromHex("000001B3").CopyTo(original, 2000)
+        System.IO.File.WriteAllBytes(firmware, original)
         Check(firmware)
         ' The new logo differs from the old one in its first quantisation value.
         Dim newLogo = CType(Jpeg.Clone(), Byte())

@@ -316,7 +316,6 @@ Public Class mainForm
                 Next
                 setupPass += "01B3"
                 Dim data01a As String = hexData + setupPass
-                Dim dataConvert As String = data01a
                 'Create RAW 01 + part1
                 Dim tmpByteArray() As Byte
                 tmpByteArray = HexStringToByteArray(data01a)
@@ -356,7 +355,7 @@ Public Class mainForm
                         ' The text before the first header, then the padded logo, then the text
                         ' taken after the footer match are joined. The firmware keeps its size
                         ' only if the logo length is unchanged.
-                        Dim usd = jpgFirm + dataConvert + imgPass
+                        Dim usd = jpgFirm + data01a + imgPass
 
                         'Write Firmware To HD
                         My.Computer.FileSystem.WriteAllBytes(SaveFileFirmwareDialog.FileName, HexStringToByteArray(usd), False)

@@ -304,21 +304,21 @@ Public Class mainForm
             logTxt.Text += "Memeriksa ukuran gambar" & vbCrLf
             ' With s above 2 the padding ends in the same 000001B3 bytes as the default footer.
             If s > 2 Then
-                Dim bytes2 As Byte() = My.Computer.FileSystem.ReadAllBytes(newLogo)
-                Dim reqData2 As New StringBuilder()
-                For Each b As Byte In bytes2
-                    reqData2.Append(b.ToString("X2"))
+                Dim logoBytes As Byte() = My.Computer.FileSystem.ReadAllBytes(newLogo)
+                Dim logoHexBuilder As New StringBuilder()
+                For Each b As Byte In logoBytes
+                    logoHexBuilder.Append(b.ToString("X2"))
                 Next
-                Dim hexData As String = reqData2.ToString()
-                Dim setupPass As String = ""
+                Dim hexData As String = logoHexBuilder.ToString()
+                Dim logoPadding As String = ""
                 For i As Integer = 1 To s
-                    setupPass += "00"
+                    logoPadding += "00"
                 Next
-                setupPass += "01B3"
-                Dim data01a As String = hexData + setupPass
+                logoPadding += "01B3"
+                Dim paddedLogo As String = hexData + logoPadding
                 'Create RAW 01 + part1
                 Dim tmpByteArray() As Byte
-                tmpByteArray = HexStringToByteArray(data01a)
+                tmpByteArray = HexStringToByteArray(paddedLogo)
                 My.Computer.FileSystem.WriteAllBytes(Path.Combine(Path.GetTempPath(), "raw.part1"), tmpByteArray, False)
 
                 ' GO to Logo Replacement 
@@ -326,7 +326,7 @@ Public Class mainForm
                 Try
                     Dim FWhex As String
                     Dim getFirm As String()
-                    Dim imgPass As String
+                    Dim firmwareTail As String
                     Dim getImg As String()
 
                     Dim bytes As Byte() = My.Computer.FileSystem.ReadAllBytes(fileFirmware)
@@ -338,12 +338,12 @@ Public Class mainForm
                     Dim sep As String() = {hexImgHeader}
                     Dim sep2 As String() = {hexImgFooter}
                     getFirm = FWhex.Split(sep, StringSplitOptions.None)
-                    Dim jpgFirm = getFirm(0)
+                    Dim firmwareHead = getFirm(0)
 
                     ' Only the first footer after the header ends the logo; the rest is kept whole.
-                    getImg = FWhex.Substring(jpgFirm.Length).Split(sep2, 2, StringSplitOptions.None)
+                    getImg = FWhex.Substring(firmwareHead.Length).Split(sep2, 2, StringSplitOptions.None)
 
-                    imgPass = getImg(1)
+                    firmwareTail = getImg(1)
                     SaveFileFirmwareDialog.InitialDirectory = "D:\"
                     SaveFileFirmwareDialog.RestoreDirectory = True
                     SaveFileFirmwareDialog.Title = "Tentukan lokasi untuk menyimpan firmware"
@@ -355,10 +355,10 @@ Public Class mainForm
                         ' The text before the first header, then the padded logo, then the text
                         ' taken after the footer match are joined. The firmware keeps its size
                         ' only if the logo length is unchanged.
-                        Dim usd = jpgFirm + data01a + imgPass
+                        Dim newFirmware = firmwareHead + paddedLogo + firmwareTail
 
                         'Write Firmware To HD
-                        My.Computer.FileSystem.WriteAllBytes(SaveFileFirmwareDialog.FileName, HexStringToByteArray(usd), False)
+                        My.Computer.FileSystem.WriteAllBytes(SaveFileFirmwareDialog.FileName, HexStringToByteArray(newFirmware), False)
                         Dim ff As New FileInfo(SaveFileFirmwareDialog.FileName)
                         Dim CekUkuranFW As Integer = ff.Length
                         ' FirmwareSize comes from the last Check. A length mismatch means the

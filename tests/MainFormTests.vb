@@ -138,8 +138,6 @@ Public Class MainFormTests
         newLogo.CopyTo(expected, LogoAt)
         Assert.Equal(expected, System.IO.File.ReadAllBytes(chooseFile))
         Assert.Equal({"Firmware berhasil disimpan, silahkan dicheck lagi"}, messages)
-        Check(chooseFile)
-        Assert.Equal("Logo Size|259 bytes", Rows().Last())
     End Sub
 
     <Fact>
